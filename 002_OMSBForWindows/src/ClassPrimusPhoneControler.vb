@@ -1,0 +1,2 @@
+Public Class ClassPrimusPhoneControler
+End Class

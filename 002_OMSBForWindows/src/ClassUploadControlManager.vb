@@ -1,0 +1,2 @@
+Public Class ClassUploadControlManager
+End Class

@@ -1,0 +1,2 @@
+Public Class ClassUploadRegDBManager
+End Class

@@ -1,0 +1,2 @@
+Public Class ServiceStatusManager
+End Class
