@@ -24,7 +24,7 @@ static int find(const char *app, const char *key, const char *file)
 {
     FILE *f = fopen(file, "rb");
     long i = 0, n = 0;
-    int in = 0, r = 0;
+    int r = 0;
     if (f) { fseek(f, 0, SEEK_END); n = ftell(f); rewind(f); }
     free(text);
     text = malloc(n + 1);
@@ -40,8 +40,8 @@ static int find(const char *app, const char *key, const char *file)
         if (*s == '[') {
             if (r) break;
             if ((e = strchr(s, ']'))) *e = 0;
-            if ((in = !strcasecmp(trim(s + 1), app))) r = 1, ins = nl ? n + 1 : n;
-        } else if (in && *s) {
+            if (!strcasecmp(trim(s + 1), app)) r = 1, ins = nl ? n + 1 : n;
+        } else if (r && *s) {
             ins = nl ? n + 1 : n;
             if ((e = strchr(s, '=')) && (*e = 0, !strcasecmp(trim(s), key))) {
                 beg = i, end = n, value = trim(e + 1);
